@@ -113,7 +113,7 @@ Public Class RTI_Processor
         ' The nth .jpg found here gets number n and later gets lps line n, so the order of this
         ' folder listing decides which image is paired with which light position.
         For Each foundfile As String In My.Computer.FileSystem.GetFiles(
-            Image_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.jpg")
+            Image_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.jpg").OrderBy(Function(name) name, StringComparer.OrdinalIgnoreCase)
             Dim f As String = i
             Dim final As String = ""
             ' Numbers below 10 get a leading zero: 7 becomes "07", and 12 stays "12".
@@ -134,7 +134,7 @@ Public Class RTI_Processor
         ' The nth file listed in jpeg-exports gets light position n, so this listing order must
         ' match the numbering given during the copy.
         For Each foundfile As String In My.Computer.FileSystem.GetFiles(
-            RTI_Directory & "jpeg-exports\", FileIO.SearchOption.SearchTopLevelOnly, "*.jpg")
+            RTI_Directory & "jpeg-exports\", FileIO.SearchOption.SearchTopLevelOnly, "*.jpg").OrderBy(Function(name) name, StringComparer.OrdinalIgnoreCase)
             file.WriteLine(foundfile & " " & lps_load(i))
             i = i + 1
         Next
@@ -164,7 +164,7 @@ Public Class RTI_Processor
 
         Dim b As Integer = 1
         For Each foundfile As String In My.Computer.FileSystem.GetFiles(
-            Image_Path, FileIO.SearchOption.SearchTopLevelOnly, Image_Extension)
+            Image_Path, FileIO.SearchOption.SearchTopLevelOnly, Image_Extension).OrderBy(Function(name) name, StringComparer.OrdinalIgnoreCase)
             Dim q As String = b
             Dim final As String = ""
             If b < 10 Then
@@ -174,7 +174,7 @@ Public Class RTI_Processor
             ' the next one is loaded.
             Dim bit As Bitmap = System.Drawing.Image.FromFile(foundfile)
             final = RTI_Directory & "jpeg-exports\" & txtObjectID.Text & "_" & q & ".jpg"
-            bit.Save(final, jgpEncoder, myEncoderParameters)
+            bit.Save(final.Replace("\", Path.DirectorySeparatorChar), jgpEncoder, myEncoderParameters)
             bit.Dispose()
             b = b + 1
         Next
@@ -186,7 +186,7 @@ Public Class RTI_Processor
         file.WriteLine(lps_load(0))
         Dim g As Integer = 1
         For Each foundfile As String In My.Computer.FileSystem.GetFiles(
-            RTI_Directory & "jpeg-exports\", FileIO.SearchOption.SearchTopLevelOnly, "*.jpg")
+            RTI_Directory & "jpeg-exports\", FileIO.SearchOption.SearchTopLevelOnly, "*.jpg").OrderBy(Function(name) name, StringComparer.OrdinalIgnoreCase)
             file.WriteLine(foundfile & " " & lps_load(g))
             g = g + 1
         Next
