@@ -25,6 +25,9 @@ Public Class FormDriver
 
     Public Sub New()
         Directory.CreateDirectory(Folder)
+        For Each dialog In {Form.dlgCommonDialog, Form.dlgLpsload, Form.dlgOpenLP}
+            dialog.InitialDirectory = Folder
+        Next
         Clock.Start()
     End Sub
 
