@@ -5,26 +5,16 @@ Imports Tests.FormDriver
 ''' <summary>Jobs 2 and 7 to 9: the data folder, the fitter options, the notes and Exit.</summary>
 Public Class ControlTests
 
-    Private Shared Function Started() As FormDriver
-        Dim d As New FormDriver
-        WriteLps(d.AppPath & "default.lps", "0.5 -0.2 0.84")
-        d.Start()
-        Return d
-    End Function
-
     <Fact>
     Public Sub SelectDataFolderShowsItWithTrailingSeparator()
-        Using d = Started()
-            d.Form.dlgDataFolder.SelectedPath = d.Folder & "store"
-            Directory.CreateDirectory(d.Folder & "store")
-            d.Click(d.Form.cmdFolder, Press("OK"))
+        Using d = ImageSetTests.WithDataFolder({"0.5 -0.2 0.84"})
             Assert.Equal(d.Folder & "store\", d.Form.lblFolderPath.Text)
         End Using
     End Sub
 
     <Fact>
     Public Sub FolderWithSpaceIsRefusedAndAskedAgain()
-        Using d = Started()
+        Using d = Started("0.5 -0.2 0.84")
             Directory.CreateDirectory(d.Folder & "my store")
             Directory.CreateDirectory(d.Folder & "store")
             d.Form.dlgDataFolder.SelectedPath = d.Folder & "my store"
@@ -40,7 +30,7 @@ Public Class ControlTests
 
     <Fact>
     Public Sub ExistingMasterBatchIsKeptOnNoAndDeletedOnYes()
-        Using d = Started()
+        Using d = Started("0.5 -0.2 0.84")
             Directory.CreateDirectory(d.Folder & "store")
             File.WriteAllText(d.Folder & "store/master_batch.bat", "rem")
             d.Form.dlgDataFolder.SelectedPath = d.Folder & "store"
@@ -54,7 +44,7 @@ Public Class ControlTests
 
     <Fact>
     Public Sub PtmFitterEnablesRgbAndPtmFitUnticksIt()
-        Using d = Started()
+        Using d = Started("0.5 -0.2 0.84")
             d.Form.btnPTMFitter.PerformClick()
             Assert.True(d.Form.chkPTM_RGB.Enabled)
             d.Form.chkPTM_RGB.Checked = True
@@ -66,7 +56,7 @@ Public Class ControlTests
 
     <Fact>
     Public Sub ClearNotesKeepsThemOnNoAndClearsOnYes()
-        Using d = Started()
+        Using d = Started("0.5 -0.2 0.84")
             d.Form.txtNotes.Text = "shot on the copy stand"
             d.Click(d.Form.cmdClear_Notes, Press("No"))
             Assert.Equal("shot on the copy stand", d.Form.txtNotes.Text)
@@ -77,11 +67,11 @@ Public Class ControlTests
 
     <Fact>
     Public Sub ExitByButtonAndByMenuClosesTheForm()
-        Using d = Started()
+        Using d = Started("0.5 -0.2 0.84")
             d.Click(d.Form.cmdExit)
             Assert.False(d.Form.Visible)
         End Using
-        Using d = Started()
+        Using d = Started("0.5 -0.2 0.84")
             d.Click(d.Form.ExitToolStripMenuItem)
             Assert.False(d.Form.Visible)
         End Using

@@ -7,8 +7,8 @@ Imports Xunit
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Drives one RTI_Processor as a user would. A WinForms timer, started before each click, answers
-''' the message boxes and dialogs that the form opens, in the order given, and keeps the text of
+''' Drives one RTI_Processor as a user would. A WinForms timer answers, in the order given,
+''' the message boxes and dialogs that the form opens while a click runs, and keeps the text of
 ''' each message box. Each test works in a folder of its own under the temp folder.
 ''' </summary>
 Public Class FormDriver
@@ -20,8 +20,8 @@ Public Class FormDriver
     Private ReadOnly Answers As New Queue(Of Action(Of Form))
     Private ReadOnly Unexpected As New List(Of String)
     Private WithEvents Clock As New Timer With {.Interval = 50}
-    Private ReadOnly placed As New List(Of String)
-    Private answered As Form
+    Private ReadOnly Placed As New List(Of String)
+    Private Answered As Form
 
     Public Sub New()
         Directory.CreateDirectory(Folder)
@@ -80,11 +80,11 @@ Public Class FormDriver
     End Function
 
     Private Sub Clock_Tick(sender As Object, e As EventArgs) Handles Clock.Tick
-        If answered IsNot Nothing AndAlso answered.Visible Then Return
-        answered = Nothing
+        If Answered IsNot Nothing AndAlso Answered.Visible Then Return
+        Answered = Nothing
         Dim dialog = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f IsNot Form AndAlso f.Visible)
         If dialog Is Nothing Then Return
-        answered = dialog
+        Answered = dialog
         Dim text = dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
         If text IsNot Nothing Then Messages.Add(CStr(text.GetValue(dialog)))
         If Answers.Count = 0 Then
@@ -94,6 +94,14 @@ Public Class FormDriver
             Answers.Dequeue()(dialog)
         End If
     End Sub
+
+    ''' <summary>Starts a form with a default.lps of these light positions in the program folder.</summary>
+    Public Shared Function Started(ParamArray positions() As String) As FormDriver
+        Dim d As New FormDriver
+        WriteLps(d.AppPath & "default.lps", positions)
+        d.Start()
+        Return d
+    End Function
 
     ''' <summary>Writes an lps file: the count, then one "x y z" line for each position.</summary>
     Public Shared Sub WriteLps(file As String, ParamArray positions() As String)
@@ -108,7 +116,7 @@ Public Class FormDriver
         For Each name In names
             Directory.CreateDirectory(Path.GetDirectoryName(AppPath & name))
             File.Copy(Path.Combine(AppPath, "hshfitter.exe"), AppPath & name, True)
-            placed.Add(AppPath & name)
+            Placed.Add(AppPath & name)
         Next
     End Sub
 
@@ -125,7 +133,7 @@ Public Class FormDriver
     Public Sub Dispose() Implements IDisposable.Dispose
         Clock.Stop()
         Form.Dispose()
-        placed.ForEach(AddressOf File.Delete)
+        Placed.ForEach(AddressOf File.Delete)
         Directory.Delete(Folder, True)
     End Sub
 End Class

@@ -9,9 +9,7 @@ Public Class ImageSetTests
 
     ''' <summary>Starts the form with these light positions and selects the data folder "store".</summary>
     Friend Shared Function WithDataFolder(positions() As String) As FormDriver
-        Dim d As New FormDriver
-        WriteLps(d.AppPath & "default.lps", positions)
-        d.Start()
+        Dim d = Started(positions)
         Directory.CreateDirectory(d.Folder & "store")
         d.Form.dlgDataFolder.SelectedPath = d.Folder & "store"
         d.Click(d.Form.cmdFolder, Press("OK"))
@@ -49,9 +47,7 @@ Public Class ImageSetTests
 
     <Fact>
     Public Sub RefusesWithoutFolderOrObjectIdOrWithExistingIdOrOtherCount()
-        Using d As New FormDriver
-            WriteLps(d.AppPath & "default.lps", "0.5 -0.2 0.84", "0.1 0.2 0.97")
-            d.Start()
+        Using d = Started("0.5 -0.2 0.84", "0.1 0.2 0.97")
             d.Click(d.Form.cmdOpen_Image, Press("OK"))
             Assert.Contains("didn't correctly select the storage directory", d.Messages(0))
         End Using

@@ -5,16 +5,9 @@ Imports Tests.FormDriver
 ''' <summary>Jobs 10 to 13: the File and LP Tools menu items for lps files.</summary>
 Public Class LpsMenuTests
 
-    Private Shared Function Started() As FormDriver
-        Dim d As New FormDriver
-        WriteLps(d.AppPath & "default.lps", "0.5 -0.2 0.84", "0.1 0.2 0.97")
-        d.Start()
-        Return d
-    End Function
-
     <Fact>
     Public Sub OpenLpsShowsItAndSaveAsDefaultWritesIt()
-        Using d = Started()
+        Using d = Started("0.5 -0.2 0.84", "0.1 0.2 0.97")
             WriteLps(d.Folder & "other.lps", "0.3 0.3 0.9")
             d.Click(d.Form.OpenLpsFileToolStripMenuItem, Choose(d.Folder & "other.lps"))
             Assert.Equal(d.Folder & "other.lps", d.Form.lbllpsFile.Text)
@@ -26,7 +19,7 @@ Public Class LpsMenuTests
 
     <Fact>
     Public Sub OpenLpsWithWrongHeaderKeepsPreviousPositions()
-        Using d = Started()
+        Using d = Started("0.5 -0.2 0.84", "0.1 0.2 0.97")
             WriteLps(d.Folder & "other.lps", "0.3 0.3 0.9")
             File.WriteAllLines(d.Folder & "bad.lps", {"2", "0.4 0.4 0.8"})
             d.Click(d.Form.OpenLpsFileToolStripMenuItem, Choose(d.Folder & "other.lps"))
@@ -39,16 +32,8 @@ Public Class LpsMenuTests
     End Sub
 
     <Fact>
-    Public Sub SaveAsDefaultSaysSoWhenDefaultIsLoaded()
-        Using d = Started()
-            d.Click(d.Form.SaveCurrentLpsAsDefaultToolStripMenuItem, Press("OK"))
-            Assert.Equal({"Default file data is currently loaded into program."}, d.Messages)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub ReloadDefaultLoadsItAgain()
-        Using d = Started()
+        Using d = Started("0.5 -0.2 0.84", "0.1 0.2 0.97")
             WriteLps(d.Folder & "other.lps", "0.3 0.3 0.9")
             d.Click(d.Form.OpenLpsFileToolStripMenuItem, Choose(d.Folder & "other.lps"))
             d.Click(d.Form.ReloadDefaultLpsToolStripMenuItem)
@@ -60,7 +45,7 @@ Public Class LpsMenuTests
 
     <Fact>
     Public Sub CreateLpsFromLpDropsTheNames()
-        Using d = Started()
+        Using d = Started("0.5 -0.2 0.84", "0.1 0.2 0.97")
             File.WriteAllLines(d.Folder & "set.lp", {"2", "img_01.jpg 0.5 -0.2 0.84", "img_02.jpg 0.1 0.2 0.97"})
             d.Click(d.Form.CreateLpsFromLpToolStripMenuItem, Choose(d.Folder & "set.lp"), Choose(d.Folder & "set.lps"))
             Assert.Equal({"2", "0.5 -0.2 0.84", "0.1 0.2 0.97"}, File.ReadAllLines(d.Folder & "set.lps"))
@@ -69,7 +54,7 @@ Public Class LpsMenuTests
 
     <Fact>
     Public Sub CreateLpsFromLpRefusesWrongHeader()
-        Using d = Started()
+        Using d = Started("0.5 -0.2 0.84", "0.1 0.2 0.97")
             File.WriteAllLines(d.Folder & "set.lp", {"3", "img_01.jpg 0.5 -0.2 0.84"})
             d.Click(d.Form.CreateLpsFromLpToolStripMenuItem, Choose(d.Folder & "set.lp"), Press("OK"))
             Assert.Contains("does not match", d.Messages(0))

@@ -7,9 +7,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub LoadsDefaultLpsAndPicksPtmfitWhenNoFitterIsPresent()
-        Using d As New FormDriver
-            WriteLps(d.AppPath & "default.lps", "0.5 -0.2 0.84", "0.1 0.2 0.97")
-            d.Start()
+        Using d = Started("0.5 -0.2 0.84", "0.1 0.2 0.97")
             Assert.Equal(d.AppPath & "default.lps", d.Form.lbllpsFile.Text)
             Assert.True(d.Form.btnPTMFit.Checked)
             Assert.True(d.Form.btnPTMFitter.Enabled)
