@@ -8,12 +8,10 @@ run() {
     shift
     sh "$program" "$@"
 }
-printf '%s\n' "$1" | tr '\\' '/' | {
-    read -r batch
-    tr '\\' '/' < "$batch" | tr -d '\r' | while read -r line; do
-        case $line in
-            cd\ * | del\ *) eval "$line" ;;
-            ?*) eval "run $line" ;;
-        esac
-    done
-}
+batch=$(printf '%s' "$1" | tr '\\' '/')
+tr '\\' '/' < "$batch" | tr -d '\r' | while read -r line; do
+    case $line in
+        cd\ * | del\ *) eval "$line" ;;
+        ?*) eval "run $line" ;;
+    esac
+done
