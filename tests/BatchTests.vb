@@ -1,7 +1,6 @@
 Imports System.IO
 Imports Xunit
 Imports Tests.FormDriver
-Imports Tests.ImageSetTests
 
 ''' <summary>Jobs 5 and 6: Create PTM/RTI Files, at once or through the master batch.</summary>
 Public Class BatchTests
@@ -12,7 +11,7 @@ Public Class BatchTests
             Directory.CreateDirectory(d.Folder & id)
             File.WriteAllText(d.Folder & id & "/shot_1.jpg", "image 1")
             File.WriteAllText(d.Folder & id & "/shot_2.jpg", "image 2")
-            Process(d, id, d.Folder & id & "/shot_1.jpg")
+            d.Process(id, d.Folder & id & "/shot_1.jpg")
         Next
         Return d
     End Function
@@ -46,7 +45,7 @@ Public Class BatchTests
             d.Form.chkPTM_LRGB.Checked = True
             d.Form.chkHSH_2.Checked = True
             d.Click(d.Form.cmdMake_Batch, Press("OK"))
-            Process(d, "two", d.Folder & "one/shot_1.jpg")
+            d.Process("two", d.Folder & "one/shot_1.jpg")
             d.Click(d.Form.cmdMake_Batch)
 
             Dim master = File.ReadAllText(d.Folder & "store/master_batch.bat")

@@ -7,7 +7,7 @@ Public Class ControlTests
 
     <Fact>
     Public Sub SelectDataFolderShowsItWithTrailingSeparator()
-        Using d = ImageSetTests.WithDataFolder({"0.5 -0.2 0.84"})
+        Using d = WithDataFolder({"0.5 -0.2 0.84"})
             Assert.Equal(d.Folder & "store\", d.Form.lblFolderPath.Text)
         End Using
     End Sub
@@ -17,12 +17,11 @@ Public Class ControlTests
         Using d = Started("0.5 -0.2 0.84")
             Directory.CreateDirectory(d.Folder & "my store")
             Directory.CreateDirectory(d.Folder & "store")
-            d.Form.dlgDataFolder.SelectedPath = d.Folder & "my store"
-            d.Click(d.Form.cmdFolder, Press("OK"), Press("OK"),
-                    Sub(dialog)
-                        d.Form.dlgDataFolder.SelectedPath = d.Folder & "store"
-                        Press("OK")(dialog)
-                    End Sub)
+            d.SelectDataFolder("my store", Press("OK"),
+                               Sub(dialog)
+                                   d.Form.dlgDataFolder.SelectedPath = d.Folder & "store"
+                                   Press("OK")(dialog)
+                               End Sub)
             Assert.Equal({"No spaces allowed"}, d.Messages)
             Assert.Equal(d.Folder & "store\", d.Form.lblFolderPath.Text)
         End Using
@@ -33,10 +32,9 @@ Public Class ControlTests
         Using d = Started("0.5 -0.2 0.84")
             Directory.CreateDirectory(d.Folder & "store")
             File.WriteAllText(d.Folder & "store/master_batch.bat", "rem")
-            d.Form.dlgDataFolder.SelectedPath = d.Folder & "store"
-            d.Click(d.Form.cmdFolder, Press("OK"), Press("No"))
+            d.SelectDataFolder("store", Press("No"))
             Assert.True(File.Exists(d.Folder & "store/master_batch.bat"))
-            d.Click(d.Form.cmdFolder, Press("OK"), Press("Yes"))
+            d.SelectDataFolder("store", Press("Yes"))
             Assert.False(File.Exists(d.Folder & "store/master_batch.bat"))
             Assert.Equal(2, d.Messages.Count)
         End Using

@@ -103,6 +103,26 @@ Public Class FormDriver
         Return d
     End Function
 
+    ''' <summary>Starts the form with these light positions and selects the data folder "store".</summary>
+    Public Shared Function WithDataFolder(positions() As String) As FormDriver
+        Dim d = Started(positions)
+        Directory.CreateDirectory(d.Folder & "store")
+        d.SelectDataFolder("store")
+        Return d
+    End Function
+
+    ''' <summary>Selects this folder of the test's with Select Data Folder, then gives the replies.</summary>
+    Public Sub SelectDataFolder(name As String, ParamArray replies() As Action(Of Form))
+        Form.dlgDataFolder.SelectedPath = Folder & name
+        Click(Form.cmdFolder, {Press("OK")}.Concat(replies).ToArray())
+    End Sub
+
+    ''' <summary>Processes the set whose first image is given, under this Object ID.</summary>
+    Public Sub Process(id As String, firstImage As String)
+        Form.txtObjectID.Text = id
+        Click(Form.cmdOpen_Image, Choose(firstImage), Press("OK"))
+    End Sub
+
     ''' <summary>Writes an lps file: the count, then one "x y z" line for each position.</summary>
     Public Shared Sub WriteLps(file As String, ParamArray positions() As String)
         IO.File.WriteAllLines(file, {CStr(positions.Length)}.Concat(positions))

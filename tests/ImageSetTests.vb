@@ -7,21 +7,6 @@ Imports Tests.FormDriver
 ''' <summary>Jobs 3 and 4: Select image and process files, with a JPEG set and with a TIF set.</summary>
 Public Class ImageSetTests
 
-    ''' <summary>Starts the form with these light positions and selects the data folder "store".</summary>
-    Friend Shared Function WithDataFolder(positions() As String) As FormDriver
-        Dim d = Started(positions)
-        Directory.CreateDirectory(d.Folder & "store")
-        d.Form.dlgDataFolder.SelectedPath = d.Folder & "store"
-        d.Click(d.Form.cmdFolder, Press("OK"))
-        Return d
-    End Function
-
-    ''' <summary>Processes the set whose first image is given, under this Object ID.</summary>
-    Friend Shared Sub Process(d As FormDriver, id As String, firstImage As String)
-        d.Form.txtObjectID.Text = id
-        d.Click(d.Form.cmdOpen_Image, Choose(firstImage), Press("OK"))
-    End Sub
-
     <Fact>
     Public Sub JpegSetIsNumberedInNameOrderAndPairedWithItsLightPositions()
         Dim positions = Enumerable.Range(1, 12).Select(Function(i) $"0.{i} -0.{i} 0.9").ToArray()
@@ -31,7 +16,7 @@ Public Class ImageSetTests
                 File.WriteAllText(d.Folder & $"src/shot_{i:00}.jpg", $"image {i}")
             Next
             d.Form.txtNotes.Text = "raking light, 12 shots"
-            Process(d, "obj", d.Folder & "src/shot_01.jpg")
+            d.Process("obj", d.Folder & "src/shot_01.jpg")
 
             Dim rti = d.Folder & "store/obj_RTI/"
             Dim lp = File.ReadAllLines(rti & "obj.lp")
@@ -63,7 +48,7 @@ Public Class ImageSetTests
 
             Directory.CreateDirectory(d.Folder & "src")
             File.WriteAllText(d.Folder & "src/shot_01.jpg", "image 1")
-            Process(d, "other", d.Folder & "src/shot_01.jpg")
+            d.Process("other", d.Folder & "src/shot_01.jpg")
             Assert.Equal("Number of image files in directory does not match number in lps file.", d.Messages(2))
             Assert.False(Directory.Exists(d.Folder & "store/other_RTI"))
         End Using
@@ -79,7 +64,7 @@ Public Class ImageSetTests
                     image.Save(d.Folder & $"src/shot_{i}.tif", ImageFormat.Tiff)
                 End Using
             Next
-            Process(d, "obj", d.Folder & "src/shot_1.tif")
+            d.Process("obj", d.Folder & "src/shot_1.tif")
 
             Dim rti = d.Folder & "store/obj_RTI/"
             Dim lp = File.ReadAllLines(rti & "obj.lp")
