@@ -116,10 +116,12 @@ Public Class RTI_Processor
             Image_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.jpg").OrderBy(Function(name) name, StringComparer.OrdinalIgnoreCase)
             Dim f As String = i
             Dim final As String = ""
-            ' Numbers below 10 get a leading zero: 7 becomes "07", and 12 stays "12".
+            ' Numbers below 10 get a leading zero: 7 becomes "07", and 12 stays "12". With 100 or
+            ' more images, numbers below 100 get one more, so that all names sort in number order.
             If i < 10 Then
                 f = "0" & i
             End If
+            If CInt(lps_load(0)) >= 100 And i < 100 Then f = "0" & f
             final = RTI_Directory & "jpeg-exports\" & txtObjectID.Text & "_" & f & ".jpg"
             My.Computer.FileSystem.CopyFile(foundfile, final)
             i = i + 1
@@ -170,6 +172,7 @@ Public Class RTI_Processor
             If b < 10 Then
                 q = "0" & b
             End If
+            If CInt(lps_load(0)) >= 100 And b < 100 Then q = "0" & q
             ' FromFile keeps the source file open until Dispose, so each bitmap is disposed before
             ' the next one is loaded.
             Dim bit As Bitmap = System.Drawing.Image.FromFile(foundfile)
@@ -213,6 +216,7 @@ Public Class RTI_Processor
         If My.Computer.FileSystem.FileExists(App_Path() & "default.lps") = False Then
             MsgBox("No default.lps calibration file found; lps file is needed for processing. Select an lps file; use the menu item to set it as default if desired.")
             OpenLpsFile()
+            Initialize()
         Else
             Dim reader As System.IO.StreamReader
 
@@ -314,7 +318,7 @@ Public Class RTI_Processor
         reader.Close()
         ' As for lps files, the header must equal the number of lines after it.
         If o - 1 <> CInt(t(0)) Then
-            MsgBox("Number of calibration lines in file " & filein & " does not match first line of lp file; " & t(0) & " <> " & CStr(o) & ". Check the lp file in a text editor for problems.")
+            MsgBox("Number of calibration lines in file " & filein & " does not match first line of lp file; " & t(0) & " <> " & CStr(o - 1) & ". Check the lp file in a text editor for problems.")
         Else
             If lets_save_the_lps.ShowDialog() = DialogResult.OK Then
                 fileout = lets_save_the_lps.FileName
@@ -442,6 +446,10 @@ Public Class RTI_Processor
     End Sub
 
     Private Sub ReloadDefaultLpsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReloadDefaultLpsToolStripMenuItem.Click
+        If My.Computer.FileSystem.FileExists(App_Path() & "default.lps") = False Then
+            MsgBox("No default.lps calibration file found; use the menu item to save the current lps file as default.")
+            Exit Sub
+        End If
         Dim reader As System.IO.StreamReader
         reader = New System.IO.StreamReader((App_Path() & "default.lps"))
         Dim i As Integer = 0

@@ -7,26 +7,30 @@ Imports Tests.FormDriver
 ''' <summary>Jobs 3 and 4: Select image and process files, with a JPEG set and with a TIF set.</summary>
 Public Class ImageSetTests
 
-    <Fact>
-    Public Sub JpegSetIsNumberedInNameOrderAndPairedWithItsLightPositions()
-        Dim positions = Enumerable.Range(1, 12).Select(Function(i) $"0.{i} -0.{i} 0.9").ToArray()
+    <Theory>
+    <InlineData(12)>
+    <InlineData(120)>
+    Public Sub JpegSetIsNumberedInNameOrderAndPairedWithItsLightPositions(count As Integer)
+        Dim positions = Enumerable.Range(1, count).Select(Function(i) $"0.{i} -0.{i} 0.9").ToArray()
+        Dim digits = If(count < 100, "00", "000")
         Using d = WithDataFolder(positions)
             Directory.CreateDirectory(d.Folder & "src")
-            For i = 1 To 12
-                File.WriteAllText(d.Folder & $"src/shot_{i:00}.jpg", $"image {i}")
+            For i = 1 To count
+                File.WriteAllText(d.Folder & $"src/shot_{i:000}.jpg", $"image {i}")
             Next
-            d.Form.txtNotes.Text = "raking light, 12 shots"
-            d.Process("obj", d.Folder & "src/shot_01.jpg")
+            d.Form.txtNotes.Text = "raking light"
+            d.Process("obj", d.Folder & "src/shot_001.jpg")
 
             Dim rti = d.Folder & "store/obj_RTI/"
             Dim lp = File.ReadAllLines(rti & "obj.lp")
-            Assert.Equal(13, lp.Length)
-            Assert.Equal("12", lp(0))
-            For i = 1 To 12
-                Assert.Equal($"image {i}", File.ReadAllText(rti & $"jpeg-exports/obj_{i:00}.jpg"))
-                Assert.EndsWith($"obj_{i:00}.jpg {positions(i - 1)}", lp(i))
+            Assert.Equal(count + 1, lp.Length)
+            Assert.Equal(CStr(count), lp(0))
+            For i = 1 To count
+                Dim exported = lp(i).Split(" "c)(0).Replace("\", "/")
+                Assert.Equal($"image {i}", File.ReadAllText(exported))
+                Assert.EndsWith($"obj_{i.ToString(digits)}.jpg {positions(i - 1)}", lp(i))
             Next
-            Assert.Equal("raking light, 12 shots", File.ReadAllText(rti & "obj.notes.txt"))
+            Assert.Equal("raking light", File.ReadAllText(rti & "obj.notes.txt"))
         End Using
     End Sub
 
@@ -54,27 +58,30 @@ Public Class ImageSetTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub TifSetIsConvertedToJpegsInJpegExports()
-        Dim positions = {"0.5 -0.2 0.84", "0.1 0.2 0.97", "-0.3 0.4 0.86"}
+    <Theory>
+    <InlineData(3)>
+    <InlineData(120)>
+    Public Sub TifSetIsConvertedToJpegsInJpegExports(count As Integer)
+        Dim positions = Enumerable.Range(1, count).Select(Function(i) $"0.{i} -0.{i} 0.9").ToArray()
+        Dim digits = If(count < 100, "00", "000")
         Using d = WithDataFolder(positions)
             Directory.CreateDirectory(d.Folder & "src")
-            For i = 1 To 3
+            For i = 1 To count
                 Using image As New Bitmap(20 + i, 10)
-                    image.Save(d.Folder & $"src/shot_{i}.tif", ImageFormat.Tiff)
+                    image.Save(d.Folder & $"src/shot_{i:000}.tif", ImageFormat.Tiff)
                 End Using
             Next
-            d.Process("obj", d.Folder & "src/shot_1.tif")
+            d.Process("obj", d.Folder & "src/shot_001.tif")
 
             Dim rti = d.Folder & "store/obj_RTI/"
             Dim lp = File.ReadAllLines(rti & "obj.lp")
-            Assert.Equal(4, lp.Length)
-            For i = 1 To 3
-                Using exported = Image.FromFile(rti & $"jpeg-exports/obj_0{i}.jpg")
+            Assert.Equal(count + 1, lp.Length)
+            For i = 1 To count
+                Using exported = Image.FromFile(lp(i).Split(" "c)(0).Replace("\", "/"))
                     Assert.Equal(ImageFormat.Jpeg, exported.RawFormat)
                     Assert.Equal(New Size(20 + i, 10), exported.Size)
                 End Using
-                Assert.EndsWith($"obj_0{i}.jpg {positions(i - 1)}", lp(i))
+                Assert.EndsWith($"obj_{i.ToString(digits)}.jpg {positions(i - 1)}", lp(i))
             Next
         End Using
     End Sub
