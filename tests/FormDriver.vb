@@ -69,6 +69,12 @@ Public Class FormDriver
     ''' <summary>A reply to a file dialog: types the full path as the file name and accepts it.</summary>
     Public Shared Function Choose(file As String) As Action(Of Form)
         Return Sub(dialog)
+                   ' Mono's dialog makes thumbnails of the images in its folder on a thread that
+                   ' waits on this one, and accepting it meanwhile deadlocks: let them finish first.
+                   For pause = 1 To 10
+                       Application.DoEvents()
+                       Threading.Thread.Sleep(20)
+                   Next
                    Dim boxes = dialog.Controls.OfType(Of ComboBox)().ToList()
                    boxes(1).Text = file
                    FindButton(dialog, If(dialog.Text = "Save As", "Save", "Open")).PerformClick()
