@@ -128,7 +128,6 @@ Public Class RTI_Processor
         Next
 
         Dim count As Integer = lps_load(0)
-        Dim m As Integer = count
         Dim file As System.IO.StreamWriter
         file = New System.IO.StreamWriter(RTI_Directory & txtObjectID.Text & ".lp")
         file.WriteLine(lps_load(0))
@@ -183,7 +182,6 @@ Public Class RTI_Processor
         Next
 
         Dim count As Integer = lps_load(0)
-        Dim z As Integer = count
         Dim file As StreamWriter
         file = New StreamWriter(RTI_Directory & txtObjectID.Text & ".lp")
         file.WriteLine(lps_load(0))
@@ -342,7 +340,6 @@ Public Class RTI_Processor
         Dim num_lines As Integer = lps_load(0)
         For i = 1 To num_lines
             Dim slice As String = lps_load(i)
-            Dim len1 As Integer = Len(slice)
             ' Each lps line must be "x y z" separated by single spaces. InStr is 1-based, so
             ' Substring(0, location1) keeps the trailing space, which CDbl ignores. For "0.5 -0.2
             ' 0.84", location1 is 4 and x is 0.5; slice2 is "-0.2 0.84", location2 is 5, so y is
