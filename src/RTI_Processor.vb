@@ -114,15 +114,15 @@ Public Class RTI_Processor
         ' folder listing decides which image is paired with which light position.
         For Each foundfile As String In My.Computer.FileSystem.GetFiles(
             Image_Path, FileIO.SearchOption.SearchTopLevelOnly, "*.jpg").OrderBy(Function(name) name, StringComparer.OrdinalIgnoreCase)
-            Dim f As String = i
+            Dim number As String = i
             Dim final As String = ""
             ' Numbers below 10 get a leading zero: 7 becomes "07", and 12 stays "12". With 100 or
             ' more images, numbers below 100 get one more, so that all names sort in number order.
             If i < 10 Then
-                f = "0" & i
+                number = "0" & i
             End If
-            If CInt(lps_load(0)) >= 100 And i < 100 Then f = "0" & f
-            final = RTI_Directory & "jpeg-exports\" & txtObjectID.Text & "_" & f & ".jpg"
+            If CInt(lps_load(0)) >= 100 And i < 100 Then number = "0" & number
+            final = RTI_Directory & "jpeg-exports\" & txtObjectID.Text & "_" & number & ".jpg"
             My.Computer.FileSystem.CopyFile(foundfile, final)
             i = i + 1
         Next
@@ -163,33 +163,33 @@ Public Class RTI_Processor
         Dim myEncoderParameter As New EncoderParameter(myEncoder, 100L)
         myEncoderParameters.Param(0) = myEncoderParameter
 
-        Dim b As Integer = 1
+        Dim i As Integer = 1
         For Each foundfile As String In My.Computer.FileSystem.GetFiles(
             Image_Path, FileIO.SearchOption.SearchTopLevelOnly, Image_Extension).OrderBy(Function(name) name, StringComparer.OrdinalIgnoreCase)
-            Dim q As String = b
+            Dim number As String = i
             Dim final As String = ""
-            If b < 10 Then
-                q = "0" & b
+            If i < 10 Then
+                number = "0" & i
             End If
-            If CInt(lps_load(0)) >= 100 And b < 100 Then q = "0" & q
+            If CInt(lps_load(0)) >= 100 And i < 100 Then number = "0" & number
             ' FromFile keeps the source file open until Dispose, so each bitmap is disposed before
             ' the next one is loaded.
             Dim bit As Bitmap = System.Drawing.Image.FromFile(foundfile)
-            final = RTI_Directory & "jpeg-exports\" & txtObjectID.Text & "_" & q & ".jpg"
+            final = RTI_Directory & "jpeg-exports\" & txtObjectID.Text & "_" & number & ".jpg"
             bit.Save(final.Replace("\", Path.DirectorySeparatorChar), jgpEncoder, myEncoderParameters)
             bit.Dispose()
-            b = b + 1
+            i = i + 1
         Next
 
         Dim count As Integer = lps_load(0)
         Dim file As StreamWriter
         file = New StreamWriter(RTI_Directory & txtObjectID.Text & ".lp")
         file.WriteLine(lps_load(0))
-        Dim g As Integer = 1
+        Dim line As Integer = 1
         For Each foundfile As String In My.Computer.FileSystem.GetFiles(
             RTI_Directory & "jpeg-exports\", FileIO.SearchOption.SearchTopLevelOnly, "*.jpg").OrderBy(Function(name) name, StringComparer.OrdinalIgnoreCase)
-            file.WriteLine(foundfile & " " & lps_load(g))
-            g = g + 1
+            file.WriteLine(foundfile & " " & lps_load(line))
+            line = line + 1
         Next
         file.Close()
 
@@ -291,12 +291,12 @@ Public Class RTI_Processor
         Dim fileout As String
         Dim filein As String
         Dim i As Integer
-        Dim t(257) As String
+        Dim lp_lines(257) As String
         Dim lets_save_the_lps As New SaveFileDialog()
         lets_save_the_lps.InitialDirectory = App_Path()
         lets_save_the_lps.Filter = "lps files (*.lps)|*.lps|All files (*.*)|*.*"
-        Dim location3 As Long
-        Dim stri As String
+        Dim location As Long
+        Dim positions As String
 
         filein = "null"
         If dlgOpenLP.ShowDialog() = DialogResult.OK Then
@@ -308,28 +308,28 @@ Public Class RTI_Processor
 
         Dim reader As System.IO.StreamReader
         reader = New System.IO.StreamReader(filein)
-        Dim o As Integer = 0 'this is our input array size
+        Dim line_count As Integer = 0 'this is our input array size
         Do While reader.Peek <> -1
-            t(o) = reader.ReadLine
-            o = o + 1
+            lp_lines(line_count) = reader.ReadLine
+            line_count = line_count + 1
         Loop
         reader.Close()
         ' As for lps files, the header must equal the number of lines after it.
-        If o - 1 <> CInt(t(0)) Then
-            MsgBox("Number of calibration lines in file " & filein & " does not match first line of lp file; " & t(0) & " <> " & CStr(o - 1) & ". Check the lp file in a text editor for problems.")
+        If line_count - 1 <> CInt(lp_lines(0)) Then
+            MsgBox("Number of calibration lines in file " & filein & " does not match first line of lp file; " & lp_lines(0) & " <> " & CStr(line_count - 1) & ". Check the lp file in a text editor for problems.")
         Else
             If lets_save_the_lps.ShowDialog() = DialogResult.OK Then
                 fileout = lets_save_the_lps.FileName
                 Dim writerlps As System.IO.StreamWriter
                 writerlps = New System.IO.StreamWriter(fileout)
-                writerlps.WriteLine(t(0))
-                For i = 1 To o - 1
+                writerlps.WriteLine(lp_lines(0))
+                For i = 1 To line_count - 1
                     ' An lp line "name x y z" becomes "x y z" by dropping everything up to the
-                    ' first space. For "img_01.jpg 0.5 -0.2 0.84", location3 is 11 and
+                    ' first space. For "img_01.jpg 0.5 -0.2 0.84", location is 11 and
                     ' Substring(11) gives "0.5 -0.2 0.84". A line with no space is kept whole.
-                    location3 = InStr(t(i), " ") 'assume names (first column) has no spaces!
-                    stri = t(i).Substring(location3) 'take whatever is after first space
-                    writerlps.WriteLine(stri)
+                    location = InStr(lp_lines(i), " ") 'assume names (first column) has no spaces!
+                    positions = lp_lines(i).Substring(location) 'take whatever is after first space
+                    writerlps.WriteLine(positions)
                 Next i
                 writerlps.Close()
             End If
