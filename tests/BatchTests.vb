@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 Imports Tests.FormDriver
 
-''' <summary>Jobs 5 and 6: Create PTM/RTI Files, at once or through the master batch.</summary>
+''' <summary>Create PTM/RTI Files, at once or through the master batch.</summary>
 Public Class BatchTests
 
     Private Shared Function WithImageSet(ids() As String) As FormDriver

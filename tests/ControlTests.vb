@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 Imports Tests.FormDriver
 
-''' <summary>Jobs 2 and 7 to 9: the data folder, the fitter options, the notes and Exit.</summary>
+''' <summary>The data folder, the fitter options, the notes and Exit.</summary>
 Public Class ControlTests
 
     <Fact>

@@ -4,7 +4,7 @@ Imports System.IO
 Imports Xunit
 Imports Tests.FormDriver
 
-''' <summary>Jobs 3 and 4: Select image and process files, with a JPEG set and with a TIF set.</summary>
+''' <summary>Select image and process files, with a JPEG set and with a TIF set.</summary>
 Public Class ImageSetTests
 
     <Theory>

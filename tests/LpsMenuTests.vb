@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 Imports Tests.FormDriver
 
-''' <summary>Jobs 10 to 13: the File and LP Tools menu items for lps files.</summary>
+''' <summary>The File and LP Tools menu items for lps files.</summary>
 Public Class LpsMenuTests
 
     <Fact>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 Imports Tests.FormDriver
 
-''' <summary>Job 1: start, with and without default.lps in the program folder.</summary>
+''' <summary>Start, with and without default.lps in the program folder.</summary>
 Public Class StartTests
 
     <Fact>
